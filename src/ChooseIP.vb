@@ -18,7 +18,7 @@ Public Class ChooseIP
             buttonSave.Enabled = False
         End If
 
-        If lblType.Text = "(Static)" Then
+        If lblType.Text = "(STATIC)" Then
             buttonSave.Enabled = True
         End If
 

@@ -111,18 +111,21 @@ Public Class frmMain
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 
-        Dim Selected As Integer = -1
+        Dim Selected As String = Nothing
         For i As Integer = 0 To LstAdapters.SelectedItems.Count - 1
-            Selected = LstAdapters.SelectedItems(i).Index
+            Selected = LstAdapters.SelectedItems(i).SubItems(0).Text
 
 
         Next
-        ' Rebuilds the whole list every tick (5000 ms). The selection is restored by row index,
-        ' not adapter name, so it lands on whatever adapter now sits at that position.
+        ' Rebuilds the whole list every tick (5000 ms). The selection is restored by connection
+        ' name (column 0), so it stays on the same adapter when the rows above it change.
         frmMain_Load(Nothing, Nothing)
-        If Selected >= 0 AndAlso Selected < LstAdapters.Items.Count Then
-            LstAdapters.Items.Item(Selected).Selected = True
-        End If
+        For Each Item As ListViewItem In LstAdapters.Items
+            If Item.SubItems(0).Text = Selected Then
+                Item.Selected = True
+                Exit For
+            End If
+        Next
     End Sub
 
     Private Sub buttonReset_Click(sender As Object, e As EventArgs) Handles buttonReset.Click
