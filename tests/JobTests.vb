@@ -61,9 +61,8 @@ Public Class JobTests
                             captions.Add(form.Text)
                             form.Close()
                         ElseIf form.GetType().Name = "DialogForm" Then
-                            Dim controls = form.Controls.Cast(Of Control)
-                            controls.OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                            controls.OfType(Of Button).First(Function(button) button.Text = If(fileName Is Nothing, "Cancel", If(TypeOf form.AcceptButton Is Button, CType(form.AcceptButton, Button).Text, "Open"))).PerformClick()
+                            form.Controls.OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                            CType(If(fileName Is Nothing, form.CancelButton, form.AcceptButton), Button).PerformClick()
                         End If
                     Next
                 End Sub
