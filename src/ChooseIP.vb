@@ -92,20 +92,6 @@ Public Class ChooseIP
 
             Case "From File.."
 
-                Select Case System.Environment.OSVersion.Version.Major.ToString
-
-                    Case Is >= 6
-
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
-
-                    Case Else
-
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
-
-                End Select
-
-                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
-
                 Dim so As New OpenFileDialog
                 so.Filter = "IP configuration files (*.ip)|*.ip"
                 Dim ddd = so.ShowDialog
@@ -143,6 +129,20 @@ Public Class ChooseIP
                     MsgBox("The selected file contains invalid settings.", MsgBoxStyle.Exclamation, "Invalid File")
                     Exit Sub
                 End If
+
+                Select Case System.Environment.OSVersion.Version.Major.ToString
+
+                    Case Is >= 6
+
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
+
+                    Case Else
+
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
+
+                End Select
+
+                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
 
                 ' This ">" truncates the log, so output from the DNS and WINS clearing above is
                 ' not kept. The trailing 1 is the gateway metric.

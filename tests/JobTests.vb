@@ -178,13 +178,15 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job9_RestoresNothingOnCancelOrFromAFileWithAnUnsafeValue()
-        Assert.Empty(SetIP("From File..", Nothing))
+    Sub Job9_KeepsTheSettingsOnCancelOrFromAFileWithAnUnsafeValue()
         Dim saved = Path.Combine(Temp, "saved.ip")
+        File.WriteAllLines(saved, {"10.0.0.9", "255.255.255.0", "10.0.0.1", "10.0.0.53", "10.0.0.60"})
+        SetIP("From File..", saved)
+        Assert.Empty(SetIP("From File..", Nothing))
         File.WriteAllLines(saved, {"10.0.0.9", "255.255.255.0|netsh", "10.0.0.1", "", ""})
         Dim dialog = My.MyProject.Forms.ChooseIP
         Assert.Equal({"Invalid File"}, Answering(saved, Sub() dialog.buttonSetIP.PerformClick()))
-        Assert.Equal({"address=", "dns=", "wins="}, KeptSettings())
+        Assert.Equal({"address=static 10.0.0.9 255.255.255.0 10.0.0.1 1", "dns=10.0.0.53", "wins=10.0.0.60"}, KeptSettings())
     End Sub
 
     <Fact>
