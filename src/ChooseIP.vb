@@ -75,18 +75,18 @@ Public Class ChooseIP
 
                 ' The single ">" truncates ip.log and later commands append with ">>", so the log
                 ' read after the Select holds only this click's output.
-                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ dhcp > """ & Environ("temp") & "\ip.log""", 0, True)
+                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ dhcp > """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 Select Case System.Environment.OSVersion.Version.Major.ToString
 
                     ' "validate=no" is passed only when the major OS version is 6 or higher.
                     Case Is >= 6
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ dhcp validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ dhcp validate=no >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                     Case Else
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ dhcp >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ dhcp >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 End Select
 
@@ -134,19 +134,19 @@ Public Class ChooseIP
 
                     Case Is >= 6
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                     Case Else
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 End Select
 
-                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
+                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 ' This ">" truncates the log, so output from the DNS and WINS clearing above is
                 ' not kept. The trailing 1 is the gateway metric.
-                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ static " & ipAddr & " " & mask & " " & gateway & " 1 > """ & Environ("temp") & "\ip.log""", 0, True)
+                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ static " & ipAddr & " " & mask & " " & gateway & " 1 > """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 For d = LBound(dnss) To UBound(dnss)
 
@@ -157,7 +157,7 @@ Public Class ChooseIP
                             ' Empty entries from ";;" or a trailing ";" are skipped.
                             If Len(dnss(d)) > 0 AndAlso IsSafeArgument(dnss(d)) Then
 
-                                Shell("cmd /c netsh interface ip add dns """ & frmMain.AdapterName & """ " & dnss(d) & " validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
+                                Shell("cmd /c netsh interface ip add dns """ & frmMain.AdapterName & """ " & dnss(d) & " validate=no >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                             End If
 
@@ -165,7 +165,7 @@ Public Class ChooseIP
 
                             If Len(dnss(d)) > 0 AndAlso IsSafeArgument(dnss(d)) Then
 
-                                Shell("cmd /c netsh interface ip add dns """ & frmMain.AdapterName & """ " & dnss(d) & " >> """ & Environ("temp") & "\ip.log""", 0, True)
+                                Shell("cmd /c netsh interface ip add dns """ & frmMain.AdapterName & """ " & dnss(d) & " >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                             End If
 
@@ -177,7 +177,7 @@ Public Class ChooseIP
 
                     If Len(winss(d)) > 0 AndAlso IsSafeArgument(winss(d)) Then
 
-                        Shell("cmd /c netsh interface ip add wins """ & frmMain.AdapterName & """ " & winss(d) & " >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip add wins """ & frmMain.AdapterName & """ " & winss(d) & " >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                     End If
 
@@ -192,21 +192,21 @@ Public Class ChooseIP
                     Exit Sub
                 End If
 
-                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ static " & cmbIP.Text & " 255.0.0.0 10.0.0.1 1 > """ & Environ("temp") & "\ip.log""", 0, True)
+                Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ static " & cmbIP.Text & " 255.0.0.0 10.0.0.1 1 > """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 Select Case System.Environment.OSVersion.Version.Major.ToString
 
                     Case Is >= 6
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none validate=no >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                     Case Else
 
-                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
+                        Shell("cmd /c netsh interface ip set dns """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
                 End Select
 
-                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", 0, True)
+                Shell("cmd /c netsh interface ip set wins """ & frmMain.AdapterName & """ static none >> """ & Environ("temp") & "\ip.log""", vbHide, True)
 
         End Select
 
