@@ -77,7 +77,7 @@ Public Class ChooseIP
                 ' read after the Select holds only this click's output.
                 Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ dhcp > """ & Environ("temp") & "\ip.log""", vbHide, True)
 
-                Select Case System.Environment.OSVersion.Version.Major.ToString
+                Select Case System.Environment.OSVersion.Version.Major
 
                     ' "validate=no" is passed only when the major OS version is 6 or higher.
                     Case Is >= 6
@@ -94,11 +94,10 @@ Public Class ChooseIP
 
                 Dim so As New OpenFileDialog
                 so.Filter = "IP configuration files (*.ip)|*.ip"
-                Dim ddd = so.ShowDialog
 
                 ' The Dispose at the end is not reached on this path, so button and cursor are
                 ' restored here.
-                If ddd = Windows.Forms.DialogResult.Cancel Then
+                If so.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                     Me.buttonSetIP.Enabled = True
                     Me.Cursor = Cursors.Default
                     Exit Sub
@@ -130,7 +129,7 @@ Public Class ChooseIP
                     Exit Sub
                 End If
 
-                Select Case System.Environment.OSVersion.Version.Major.ToString
+                Select Case System.Environment.OSVersion.Version.Major
 
                     Case Is >= 6
 
@@ -150,7 +149,7 @@ Public Class ChooseIP
 
                 For d = LBound(dnss) To UBound(dnss)
 
-                    Select Case System.Environment.OSVersion.Version.Major.ToString
+                    Select Case System.Environment.OSVersion.Version.Major
 
                         Case Is >= 6
 
@@ -194,7 +193,7 @@ Public Class ChooseIP
 
                 Shell("cmd /c netsh interface ip set address """ & frmMain.AdapterName & """ static " & cmbIP.Text & " 255.0.0.0 10.0.0.1 1 > """ & Environ("temp") & "\ip.log""", vbHide, True)
 
-                Select Case System.Environment.OSVersion.Version.Major.ToString
+                Select Case System.Environment.OSVersion.Version.Major
 
                     Case Is >= 6
 
@@ -245,9 +244,7 @@ Public Class ChooseIP
         so.FileName = Me.Label1.Text & ".ip"
         so.Filter = "IP configuration files (*.ip)|*.ip"
 
-        Dim dg As DialogResult = so.ShowDialog()
-
-        If dg = Windows.Forms.DialogResult.OK Then
+        If so.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             Dim writer As New System.IO.StreamWriter(so.FileName)
 

@@ -12,9 +12,8 @@ Public Class frmMain
             lblAdminWarning.Visible = True
             LstAdapters.Enabled = False
         End If
-        Dim WindowsVersion As Integer = Environment.OSVersion.Version.Major
 
-        If WindowsVersion.ToString < 6 Then
+        If Environment.OSVersion.Version.Major < 6 Then
             buttonReset.Enabled = False
             buttonReset.Text = "Win 7 only"
         End If
@@ -79,8 +78,7 @@ Public Class frmMain
                                 items(8) = "(STATIC)"
                             End If
                         End If
-                        Dim listitem As New ListViewItem(items)
-                        LstAdapters.Items.Add(listitem)
+                        LstAdapters.Items.Add(New ListViewItem(items))
                     End If
                 Next
             End If
