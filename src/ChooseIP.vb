@@ -241,7 +241,7 @@ Public Class ChooseIP
     Private Sub buttonSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonSave.Click
 
         Dim so As New SaveFileDialog
-        so.FileName = Me.Label1.Text & ".ip"
+        so.FileName = Me.lblName.Text & ".ip"
         so.Filter = "IP configuration files (*.ip)|*.ip"
 
         If so.ShowDialog() = Windows.Forms.DialogResult.OK Then

@@ -91,8 +91,8 @@ Public Class frmMain
         For i As Integer = 0 To LstAdapters.SelectedItems.Count - 1
 
             AdapterName = LstAdapters.SelectedItems(i).SubItems(0).Text
-            ChooseIP.Label1.Text = LstAdapters.SelectedItems(i).SubItems(0).Text
-            ChooseIP.Label2.Text = LstAdapters.SelectedItems(i).SubItems(1).Text
+            ChooseIP.lblName.Text = LstAdapters.SelectedItems(i).SubItems(0).Text
+            ChooseIP.lblDescription.Text = LstAdapters.SelectedItems(i).SubItems(1).Text
             ChooseIP.lblIP.Text = LstAdapters.SelectedItems(i).SubItems(2).Text
             ChooseIP.lblMask.Text = LstAdapters.SelectedItems(i).SubItems(5).Text
             ChooseIP.lblGateway.Text = LstAdapters.SelectedItems(i).SubItems(4).Text

@@ -125,7 +125,7 @@ Public Class JobTests
         Dim row = Main.LstAdapters.Items(0)
         Assert.True(dialog.Visible)
         Assert.Equal({row.Text, row.SubItems(1).Text, row.SubItems(2).Text, row.SubItems(5).Text, row.SubItems(4).Text, row.SubItems(6).Text, row.SubItems(7).Text, row.SubItems(3).Text},
-                     {dialog.Label1.Text, dialog.Label2.Text, dialog.lblIP.Text, dialog.lblMask.Text, dialog.lblGateway.Text, dialog.lblDNS.Text, dialog.lblWINS.Text, dialog.lblMAC.Text})
+                     {dialog.lblName.Text, dialog.lblDescription.Text, dialog.lblIP.Text, dialog.lblMask.Text, dialog.lblGateway.Text, dialog.lblDNS.Text, dialog.lblWINS.Text, dialog.lblMAC.Text})
     End Sub
 
     <Fact>
