@@ -92,28 +92,28 @@ Public Class ChooseIP
 
             Case "From File.."
 
-                Dim so As New OpenFileDialog
-                so.Filter = "IP configuration files (*.ip)|*.ip"
+                Dim dialog As New OpenFileDialog
+                dialog.Filter = "IP configuration files (*.ip)|*.ip"
 
                 ' The Dispose at the end is not reached on this path, so button and cursor are
                 ' restored here.
-                If so.ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                If dialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then
                     Me.buttonSetIP.Enabled = True
                     Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
 
-                Dim readr As New System.IO.StreamReader(so.FileName, System.Text.Encoding.UTF8)
+                Dim reader As New System.IO.StreamReader(dialog.FileName, System.Text.Encoding.UTF8)
 
                 Dim allData(9) As Object
 
                 For r = 0 To 8
 
-                    allData(r) = readr.ReadLine()
+                    allData(r) = reader.ReadLine()
 
                 Next
 
-                readr.Close()
+                reader.Close()
 
                 Dim ipAddr = allData(0)
                 Dim mask = allData(1)
@@ -209,11 +209,11 @@ Public Class ChooseIP
 
         End Select
 
-        Dim readrr As New System.IO.StreamReader(Environ("temp") & "\ip.log", System.Text.Encoding.UTF8)
+        Dim logReader As New System.IO.StreamReader(Environ("temp") & "\ip.log", System.Text.Encoding.UTF8)
 
-        Dim IPLogfile As String = readrr.ReadToEnd
+        Dim IPLogfile As String = logReader.ReadToEnd
 
-        readrr.Close()
+        logReader.Close()
 
         frmMain.frmMain_Load(Nothing, Nothing)
 
@@ -240,13 +240,13 @@ Public Class ChooseIP
 
     Private Sub buttonSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonSave.Click
 
-        Dim so As New SaveFileDialog
-        so.FileName = Me.lblName.Text & ".ip"
-        so.Filter = "IP configuration files (*.ip)|*.ip"
+        Dim dialog As New SaveFileDialog
+        dialog.FileName = Me.lblName.Text & ".ip"
+        dialog.Filter = "IP configuration files (*.ip)|*.ip"
 
-        If so.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Dim writer As New System.IO.StreamWriter(so.FileName)
+            Dim writer As New System.IO.StreamWriter(dialog.FileName)
 
             ' This write order must match the read order in buttonSetIP_Click.
             writer.WriteLine(Me.lblIP.Text)
@@ -257,7 +257,7 @@ Public Class ChooseIP
 
             writer.Close()
 
-            MsgBox("Current network settings have been saved to " & so.FileName & ". To restore these settings later, choose ""From File"" from the selection list.", MsgBoxStyle.Information, "Configuration Saved")
+            MsgBox("Current network settings have been saved to " & dialog.FileName & ". To restore these settings later, choose ""From File"" from the selection list.", MsgBoxStyle.Information, "Configuration Saved")
 
         End If
 
