@@ -77,7 +77,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Sub Job1_ListsTheAdaptersThatAreUpWithAnIPv4Address()
+    Sub ListsTheAdaptersThatAreUpWithAnIPv4Address()
         Main.Show()
         Dim expected = From nic In NetworkInterface.GetAllNetworkInterfaces()
                        Where nic.OperationalStatus = OperationalStatus.Up AndAlso Not nic.Name.ToLower.Contains("wireless")
@@ -90,7 +90,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job2_WarnsAUserWhoIsNotAnAdministrator()
+    Sub WarnsAUserWhoIsNotAnAdministrator()
         Main.Show()
         Assert.False(Main.lblAdminWarning.Visible)
         Thread.CurrentPrincipal = New GenericPrincipal(New GenericIdentity("user"), {})
@@ -101,7 +101,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job3_RefreshKeepsTheSelectedAdapterWhenTheRowsAboveItChange()
+    Sub RefreshKeepsTheSelectedAdapterWhenTheRowsAboveItChange()
         Main.Show()
         Dim adapter = Main.LstAdapters.Items(0).Text
         ' An adapter listed above it at the last refresh has gone down since.
@@ -116,7 +116,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job4_ChangeIPOpensTheDialogForTheSelectedAdapterOnly()
+    Sub ChangeIPOpensTheDialogForTheSelectedAdapterOnly()
         Main.Show()
         Main.buttonChangeIP.PerformClick()
         Assert.Equal(Color.Red, Main.lblError.ForeColor)
@@ -129,7 +129,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job5_OffersDhcpAFileAndTheAddressesNotInTheList()
+    Sub OffersDhcpAFileAndTheAddressesNotInTheList()
         Main.Show()
         Main.LstAdapters.Items(0).SubItems(8).Text = "(DHCP)"
         Main.LstAdapters.Items.Add(New ListViewItem({"other", "", "10.0.0.5"}))
@@ -141,26 +141,26 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job6_SwitchesTheAdapterToDhcp()
+    Sub SwitchesTheAdapterToDhcp()
         SetIP("DHCP")
         Assert.Equal({"address=dhcp", "dns=dhcp", "wins="}, KeptSettings())
     End Sub
 
     <Fact>
-    Sub Job7_GivesTheAdapterAFixedAddress()
+    Sub GivesTheAdapterAFixedAddress()
         SetIP("10.0.0.77")
         Assert.Equal({"address=static 10.0.0.77 255.0.0.0 10.0.0.1 1", "dns=", "wins="}, KeptSettings())
     End Sub
 
     <Fact>
-    Sub Job7_RunsNothingForATypedAddressWithCmdMetacharacters()
+    Sub RunsNothingForATypedAddressWithCmdMetacharacters()
         Assert.Equal({"Invalid IP"}, SetIP("10.0.0.7&netsh"))
         Assert.Empty(Directory.GetFileSystemEntries(Temp))
         Assert.True(My.MyProject.Forms.ChooseIP.buttonSetIP.Enabled)
     End Sub
 
     <Fact>
-    Sub Job8_SavesTheCurrentSettingsToAnIpFile()
+    Sub SavesTheCurrentSettingsToAnIpFile()
         Dim dialog = OpenChooseIP()
         Dim saved = Path.Combine(Temp, "saved.ip")
         Assert.Equal({"Configuration Saved"}, Answering(saved, Sub() dialog.buttonSave.PerformClick()))
@@ -168,7 +168,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job9_RestoresTheSettingsOfAnIpFile()
+    Sub RestoresTheSettingsOfAnIpFile()
         Dim saved = Path.Combine(Temp, "saved.ip")
         File.WriteAllLines(saved, {"10.0.0.9", "255.255.255.0", "10.0.0.1", "10.0.0.53;;10.0.0.54", "10.0.0.60"})
         SetIP("From File..", saved)
@@ -178,7 +178,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job9_KeepsTheSettingsOnCancelOrFromAFileWithAnUnsafeValue()
+    Sub KeepsTheSettingsOnCancelOrFromAFileWithAnUnsafeValue()
         Dim saved = Path.Combine(Temp, "saved.ip")
         File.WriteAllLines(saved, {"10.0.0.9", "255.255.255.0", "10.0.0.1", "10.0.0.53", "10.0.0.60"})
         SetIP("From File..", saved)
@@ -190,7 +190,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job10_ReportsAnErrorAndHandsBackToTheMainWindow()
+    Sub ReportsAnErrorAndHandsBackToTheMainWindow()
         SetIP("10.0.0.300")
         Assert.Equal(Color.Red, Main.lblError.ForeColor)
         Assert.Equal("Error: ""10.0.0.300"" is not a valid IPv4 address." & vbLf, Main.lblError.Text)
@@ -198,7 +198,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub Job11_ResetsTheNetwork()
+    Sub ResetsTheNetwork()
         SetIP("DHCP")
         Main.buttonReset.PerformClick()
         Assert.Equal(Color.Blue, Main.lblError.ForeColor)
